@@ -48,6 +48,7 @@ Public Class ListBoxDD
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         iDragItemIndex = IndexFromPoint(New Point(e.X, e.Y))
+        MyBase.OnMouseDown(e)
     End Sub
 
     Protected Overrides Sub OnDragDrop(ByVal e As System.Windows.Forms.DragEventArgs)
