@@ -41,7 +41,7 @@ Public Class frmMain
         cbColumns.SelectedItem = CType(RegistryData.GetValue("Columns", "2"), Integer)
         tbarQuality.Value = CType(RegistryData.GetValue("Quality", 75), Integer)
         tbarScale.Value = CType(RegistryData.GetValue("Scale", 100), Integer)
-        tbOutputPath.Text = CType(RegistryData.GetValue("Output path", Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Untitled.jpg"), String)
+        tbOutputPath.Text = CType(RegistryData.GetValue("Output path", Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Untitled.jpg")), String)
 
         Me.Text = Application.ProductName & " " & Application.ProductVersion.Substring(0, Application.ProductVersion.LastIndexOf(".")) & " • by Meldevio_"
 
@@ -452,7 +452,11 @@ Exit_Build:
 
     Private Sub btOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btOpen.Click
         If File.Exists(tbOutputPath.Text) Then
-            System.Diagnostics.Process.Start(tbOutputPath.Text)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                System.Diagnostics.Process.Start("xdg-open", """" & tbOutputPath.Text & """")
+            Else
+                System.Diagnostics.Process.Start(tbOutputPath.Text)
+            End If
         End If
     End Sub
 
