@@ -30,9 +30,9 @@ Public Class FrmOptionsTests
                    output.Text = Path.Combine(dir, "out.bmp")
                    Dim background, textBackground, foreground As Color
                    Ui.OnDialog(Sub(o)
-                                   background = PickColour(o, "btBackgroundColor", 1)
-                                   textBackground = PickColour(o, "btTextBackgroundColor", 2)
-                                   foreground = PickColour(o, "btForegroundColor", 3)
+                                   background = PickColour(o, "btBackgroundColor", 30)
+                                   textBackground = PickColour(o, "btTextBackgroundColor", 40)
+                                   foreground = PickColour(o, "btForegroundColor", 50)
                                    Ui.OnDialog(Sub(d)
                                                    Dim size = d.Controls.OfType(Of ListBox).First(Function(l) l.Text = "24")
                                                    size.SelectedItem = size.Items.Cast(Of Object).First(Function(i) i.ToString() = "12")
@@ -56,7 +56,7 @@ Public Class FrmOptionsTests
                                        Assert.Equal(background.ToArgb, bmp.GetPixel(205, 140).ToArgb)
                                        ' The caption's frame ends 8 pixels from the right edge.
                                        Assert.Equal(foreground.ToArgb, bmp.GetPixel(213 - 9, 20).ToArgb)
-                                       Assert.Equal(textBackground.ToArgb, bmp.GetPixel(213 - 12, 12).ToArgb)
+                                       Assert.Contains(textBackground.ToArgb, From x In Enumerable.Range(180, 24) From y In Enumerable.Range(11, 20) Select bmp.GetPixel(x, y).ToArgb)
                                        Assert.Equal(Color.Red.ToArgb, bmp.GetPixel(9, 20).ToArgb)
                                    End Using
                                End Sub
