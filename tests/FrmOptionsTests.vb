@@ -24,7 +24,7 @@ Public Class FrmOptionsTests
         Ui.Run(Sub()
                    Dim dir = Ui.Folder("options")
                    Dim f = Ui.Start()
-                   Ui.AddFiles(f, Path.Combine(dir, "a.bmp"), Path.Combine(dir, "d.bmp"))
+                   Ui.AddFiles(f, dir, "a.bmp", "d.bmp")
                    Ui.Find(Of TextBox)(f, "tbDescription").Text = "Hi"
                    Dim output = Ui.Find(Of TextBox)(f, "tbOutputPath")
                    output.Text = Path.Combine(dir, "out.bmp")

@@ -97,8 +97,8 @@ Module Ui
                  End Sub)
     End Sub
 
-    Sub AddFiles(f As Form, ParamArray names As String())
-        OnFileDialog("Open", names)
+    Sub AddFiles(f As Form, dir As String, ParamArray names As String())
+        OnFileDialog("Open", names.Select(Function(n) Path.Combine(dir, n)).ToArray())
         Press(f, "btFileAdd")
     End Sub
 
