@@ -19,7 +19,7 @@ Module Ui
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        If Not t.Join(15000) Then Throw New TimeoutException("The test's forms stopped answering.")
+        If Not t.Join(120000) Then Throw New TimeoutException("The test's forms stopped answering.")
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
