@@ -78,8 +78,8 @@ Public Class frmMain
     End Sub
 
     Private Sub btBuild_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btBuild.Click
-        ' Run the build on a thread pool thread
-        System.Threading.ThreadPool.QueueUserWorkItem(New System.Threading.WaitCallback(AddressOf Build))
+        ' Run the build on the form's own thread, once the click has been handled
+        BeginInvoke(New System.Threading.WaitCallback(AddressOf Build), New Object() {Nothing})
     End Sub
 
     Private Sub Build(ByVal si As Object)

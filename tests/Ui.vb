@@ -8,6 +8,8 @@ Module Ui
         Dim failure As Exception = Nothing
         Dim t As New Thread(Sub()
                                 Try
+                                    ' As under a debugger: a control touched from another thread throws.
+                                    Control.CheckForIllegalCrossThreadCalls = True
                                     Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Meldevio_\PicJoiner", False)
                                     body()
                                 Catch ex As Exception
