@@ -106,16 +106,19 @@ Public Class ListBoxDD
                 index = Items.Count - 1
                 bLastRow = True
             End If
-            rectangle = GetItemRectangle(index)
-            If iLastLine > -1 Then
-                ' the last line is eraseable
-                DrawVisualQue(Me.BackColor, rectangle)
+            ' An empty list has no row to mark, so no line is drawn.
+            If index > -1 Then
+                rectangle = GetItemRectangle(index)
+                If iLastLine > -1 Then
+                    ' the last line is eraseable
+                    DrawVisualQue(Me.BackColor, rectangle)
+                End If
+                ' The line sits at the top edge of the target row, where the entry will be inserted.
+                ' Past the last row it moves to the bottom edge: a row at Y=26 with height 13 gives
+                ' 39.
+                iLastLine = rectangle.Y + IIf(bLastRow, rectangle.Height, 0)
+                DrawVisualQue(Me.ForeColor, rectangle)
             End If
-            ' The line sits at the top edge of the target row, where the entry will be inserted.
-            ' Past the last row it moves to the bottom edge: a row at Y=26 with height 13 gives
-            ' 39.
-            iLastLine = rectangle.Y + IIf(bLastRow, rectangle.Height, 0)
-            DrawVisualQue(Me.ForeColor, rectangle)
             effect = IIf((ModifierKeys And Keys.Control) <> 0, DragDropEffects.Copy, DragDropEffects.Move)
             e.Effect = effect
         End If

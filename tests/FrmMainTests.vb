@@ -144,15 +144,25 @@ Public Class FrmMainTests
                    Dim f = Ui.Start()
                    Dim list = Ui.Find(Of ListBox)(f, "lbFiles")
                    Ui.AddFiles(f, dir, "a.bmp", "b.bmp", "c.bmp", "d.bmp")
-                   Dim from = Ui.Centre(list, list.GetItemRectangle(0))
-                   Dim onto = Ui.Centre(list, list.GetItemRectangle(3))
-                   Dim moves As New List(Of Object) From {"mousemove", from.X, from.Y, "mousedown", "1"}
-                   For i = 1 To 10
-                       moves.AddRange({"sleep", "0.05", "mousemove", from.X, from.Y + (onto.Y - from.Y) * i \ 10})
-                   Next
-                   moves.AddRange({"sleep", "0.2", "mouseup", "1"})
-                   Ui.Xdotool(moves.ToArray())
+                   Dim drag = Sub(from As Point, onto As Point)
+                                  Dim moves As New List(Of Object) From {"mousemove", from.X, from.Y, "mousedown", "1"}
+                                  For i = 1 To 10
+                                      moves.AddRange({"sleep", "0.05", "mousemove", from.X + (onto.X - from.X) * i \ 10, from.Y + (onto.Y - from.Y) * i \ 10})
+                                  Next
+                                  moves.AddRange({"sleep", "0.2", "mouseup", "1"})
+                                  Ui.Xdotool(moves.ToArray())
+                              End Sub
+                   drag(Ui.Centre(list, list.GetItemRectangle(0)), Ui.Centre(list, list.GetItemRectangle(3)))
                    Assert.Equal("b,c,a,d", Ui.Listed(f))
+
+                   ' A file name dragged in from another window lands in the emptied list.
+                   Ui.Press(f, "btFileClear")
+                   Dim source As New Form With {.StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(f.Right + 20, f.Top, 200, 100)}
+                   AddHandler source.MouseDown, Sub() source.DoDragDrop(Path.Combine(dir, "c.bmp"), DragDropEffects.Copy Or DragDropEffects.Move)
+                   source.Show()
+                   Ui.Pump()
+                   drag(Ui.Centre(source), Ui.Centre(list))
+                   Assert.Equal("c", Ui.Listed(f))
                End Sub)
     End Sub
 
