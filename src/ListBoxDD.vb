@@ -14,7 +14,10 @@ Public Class ListBoxDD
         ' show the drop position
         Dim g As Graphics
         g = Graphics.FromHwnd(Handle)
-        g.DrawLine(New Pen(color), rectangle.X, iLastLine, rectangle.Width, iLastLine)
+        Dim p As New Pen(color)
+        g.DrawLine(p, rectangle.X, iLastLine, rectangle.Width, iLastLine)
+        p.Dispose()
+        g.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -128,6 +128,9 @@ Public Class frmMain
                     orgImage.Dispose()
                 Catch e1 As Exception
                     MessageBox.Show(strFilename & " could not be opened.", "Build failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    For Each bmpImage As Bitmap In alImages
+                        bmpImage.Dispose()
+                    Next
                     ' The first unreadable file ends the whole build.
                     GoTo Exit_Build
                 End Try
@@ -234,6 +237,7 @@ Public Class frmMain
                 ' Draw the image in proper location
                 g.DrawImage(alImages(i), iCurX + xc, iCurY + yc, x, y)
             Next
+            p.Dispose()
 
             ' The grid is already drawn onto bmpFinal, so the scaled images can be freed before
             ' the caption.
@@ -246,8 +250,8 @@ Public Class frmMain
                 Dim layoutRectangle1 As New PointF(0, 0)
                 Dim format1 As New StringFormat
                 format1.FormatFlags = StringFormatFlags.FitBlackBox
-                format1.FormatFlags = StringFormatFlags.NoClip
-                format1.FormatFlags = StringFormatFlags.NoWrap
+                format1.FormatFlags = format1.FormatFlags Or StringFormatFlags.NoClip
+                format1.FormatFlags = format1.FormatFlags Or StringFormatFlags.NoWrap
 
                 Dim size As New SizeF
                 size = g.MeasureString(Description, fntDescription, layoutRectangle1, format1)
@@ -275,6 +279,7 @@ Public Class frmMain
                 Dim p2 As New Pen(cForeground, iBorderSize)
                 pts = New Point() {New Point(iLeftMargin + p0, iTopMargin + p0), New Point(iLeftMargin + iWidth - p1, iTopMargin + p0), New Point(iLeftMargin + iWidth - p1, iTopMargin + iHeight - p1), New Point(iLeftMargin + p0, iTopMargin + iHeight - p1), New Point(iLeftMargin + p0, iTopMargin + p0), New Point(iLeftMargin + p0 + 1, iTopMargin + p0)}
                 g.DrawLines(p2, pts)
+                p2.Dispose()
                 ' The fill starts inside the frame so it does not cover the frame line.
                 g.FillRectangle(New SolidBrush(cTextBackground), iLeftMargin + iBorderSize, iTopMargin + iBorderSize, iWidth - iBorderSize * 2, iHeight - iBorderSize * 2)
                 g.DrawString(Description, fntDescription, New SolidBrush(cForeground), New PointF(iLeftMargin + p0 + 1, iTopMargin + p0 + 1), format1)
@@ -293,6 +298,8 @@ Public Class frmMain
                 End If
             Catch e1 As Exception
                 MessageBox.Show("File could not be saved.", "Build failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                g.Dispose()
+                bmpFinal.Dispose()
                 GoTo Exit_Build
             End Try
 
@@ -464,14 +471,16 @@ Exit_Build:
         ' Any edit to the path disables Open until the next successful build.
         btOpen.Enabled = False
         tbarQuality.Enabled = Not tbOutputPath.Text.Trim.ToLower.EndsWith(".bmp")
-        ' Switching to .bmp stores the current quality in Tag and forces 100. A later non-.bmp
-        ' name restores it when Tag holds a non-zero value.
+        ' Switching to .bmp stores the current quality in Tag, unless one is stored already, and
+        ' forces 100. A later non-.bmp name restores it when Tag holds a non-zero value, and
+        ' empties Tag.
         If tbOutputPath.Text.Trim.ToLower.EndsWith(".bmp") Then
-            tbarQuality.Tag = tbarQuality.Value
+            If Not CType(tbarQuality.Tag, Boolean) Then tbarQuality.Tag = tbarQuality.Value
             lblQualityValue.Text = "100"
             tbarQuality.Value = 100
         ElseIf CType(tbarQuality.Tag, Boolean) Then
             tbarQuality.Value = CType(tbarQuality.Tag, Integer)
+            tbarQuality.Tag = Nothing
         End If
     End Sub
 

@@ -37,12 +37,10 @@ Partial Public Class frmOptions
 
         ' get size of string
         Dim ptStrLocation As New PointF(0, 0)
-        ' Each assignment replaces FormatFlags rather than adding to it, so only NoWrap is in
-        ' effect.
         Dim sf As New StringFormat
         sf.FormatFlags = StringFormatFlags.FitBlackBox
-        sf.FormatFlags = StringFormatFlags.NoClip
-        sf.FormatFlags = StringFormatFlags.NoWrap
+        sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoClip
+        sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
         ' A pen stroke is centred on its path, so the outer border is inset by half its width to
         ' stay inside the bitmap; for width 3, floor gives 1 and ceiling gives 2.
         Dim bolBorderFloorPosition As Integer = CInt(Math.Floor(iBorderWidth / 2))
@@ -94,9 +92,13 @@ Partial Public Class frmOptions
         ' The fill starts inside the outline so the border stroke stays visible.
         g.FillRectangle(New SolidBrush(cTextBackground), c + bolBorder, d + bolBorder, w - bolBorder * 2, h - bolBorder * 2)
         g.DrawString(strAmostra, fntDescription, New SolidBrush(cForeground), New PointF(c + bolBorderFloorPosition + 1, d + bolBorderFloorPosition + 1), sf)
+        pbordercolor.Dispose()
+        g.Dispose()
 
         ' retornamos a bitmap
+        Dim bAnterior As Image = pbSample.Image
         pbSample.Image = bAmostra
+        If Not bAnterior Is Nothing Then bAnterior.Dispose()
     End Sub
 
     ' Botão 'OK'. O form é fechado.
