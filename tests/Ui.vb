@@ -112,8 +112,8 @@ Module Ui
         Return Find(Of StatusBar)(f, "sbMain").Panels(0).Text
     End Function
 
-    ' Presses Build and waits until the build, which runs on a thread of its own, gives the
-    ' controls back.
+    ' Presses Build and waits until the build, which starts once the click has been handled,
+    ' gives the controls back.
     Sub Build(f As Form)
         Dim button = Find(Of Button)(f, "btBuild")
         Dim done As Boolean = False
