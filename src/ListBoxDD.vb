@@ -57,14 +57,12 @@ Public Class ListBoxDD
     Protected Overrides Sub OnDragDrop(ByVal e As System.Windows.Forms.DragEventArgs)
         Dim index As Integer
         Dim point As Point
-        Dim strItem As String
         If e.Effect = DragDropEffects.Move OrElse e.Effect = DragDropEffects.Copy Then
             point = PointToClient(New Point(e.X, e.Y))
             index = IndexFromPoint(point)
             ' A drop on a row inserts before it, and anywhere else appends.
             If index > -1 AndAlso index < Items.Count Then
                 ' from one listbox to another on a certain drop position
-                strItem = e.Data.GetData(DataFormats.Text)
                 Items.Insert(index, e.Data.GetData(DataFormats.Text))
                 iDropItemIndex = index
             Else ' otherwise 
@@ -76,10 +74,8 @@ Public Class ListBoxDD
 
     Protected Overrides Sub OnDragEnter(ByVal e As System.Windows.Forms.DragEventArgs)
         If e.Data.GetDataPresent(DataFormats.Text) Then
-            Dim effect As System.Windows.Forms.DragDropEffects
             ' Ctrl gives Copy. Only Move makes the source remove its entry.
-            effect = IIf((ModifierKeys And Keys.Control) <> 0, DragDropEffects.Copy, DragDropEffects.Move)
-            e.Effect = effect
+            e.Effect = IIf((ModifierKeys And Keys.Control) <> 0, DragDropEffects.Copy, DragDropEffects.Move)
         Else
             e.Effect = DragDropEffects.None
         End If
@@ -97,7 +93,6 @@ Public Class ListBoxDD
     Protected Overrides Sub OnDragOver(ByVal e As System.Windows.Forms.DragEventArgs)
         If e.Effect <> DragDropEffects.None Then
             Dim index As Integer
-            Dim effect As System.Windows.Forms.DragDropEffects
             Dim point As Point
             Dim rectangle As Rectangle
             Dim bLastRow As Boolean
@@ -122,8 +117,7 @@ Public Class ListBoxDD
                 iLastLine = rectangle.Y + IIf(bLastRow, rectangle.Height, 0)
                 DrawVisualQue(Me.ForeColor, rectangle)
             End If
-            effect = IIf((ModifierKeys And Keys.Control) <> 0, DragDropEffects.Copy, DragDropEffects.Move)
-            e.Effect = effect
+            e.Effect = IIf((ModifierKeys And Keys.Control) <> 0, DragDropEffects.Copy, DragDropEffects.Move)
         End If
     End Sub
 End Class
