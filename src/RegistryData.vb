@@ -41,7 +41,7 @@ Public Class RegistryData
         objRegKey = objRegKeyCU.CreateSubKey(strKey)
         ' Only Int32 values are stored as numbers. Everything else is converted to text. objValue
         ' must not be Nothing.
-        If objValue.GetType Is Type.GetType("System.Int32") Then
+        If objValue.GetType Is GetType(Integer) Then
             objRegKey.SetValue(strName, CType(objValue, Integer))
         Else
             objRegKey.SetValue(strName, CType(objValue, String))
