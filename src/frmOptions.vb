@@ -43,55 +43,54 @@ Partial Public Class frmOptions
         sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
         ' A pen stroke is centred on its path, so the outer border is inset by half its width to
         ' stay inside the bitmap; for width 3, floor gives 1 and ceiling gives 2.
-        Dim bolBorderFloorPosition As Integer = CInt(Math.Floor(iBorderWidth / 2))
-        Dim bolBorderCeilingPosition As Integer = CInt(Math.Ceiling(iBorderWidth / 2))
+        Dim iBorderFloorPosition As Integer = CInt(Math.Floor(iBorderWidth / 2))
+        Dim iBorderCeilingPosition As Integer = CInt(Math.Ceiling(iBorderWidth / 2))
 
-        Dim sizString As New SizeF()
-        sizString = g.MeasureString(strAmostra, fntDescription, ptStrLocation, sf)
+        Dim sizString As SizeF = g.MeasureString(strAmostra, fntDescription, ptStrLocation, sf)
 
         g.FillRectangle(New SolidBrush(cBackground), 0, 0, bAmostra.Width, bAmostra.Height)
 
         If iBorderWidth > 0 Then
-            g.DrawRectangle(New Pen(cForeground, iBorderWidth), bolBorderFloorPosition, bolBorderFloorPosition, bAmostra.Width - iBorderWidth, bAmostra.Height - iBorderWidth)
+            g.DrawRectangle(New Pen(cForeground, iBorderWidth), iBorderFloorPosition, iBorderFloorPosition, bAmostra.Width - iBorderWidth, bAmostra.Height - iBorderWidth)
         End If
 
         ' desenhando o texto
-        Dim c As Integer
-        Dim d As Integer
+        Dim iLeft As Integer
+        Dim iTop As Integer
 
         ' calculamos a area e posição que vamos ocupar
-        Dim bolBorder As Integer = Math.Max(1, iBorderWidth)
-        bolBorderFloorPosition = CInt(Math.Floor(bolBorder / 2))
-        bolBorderCeilingPosition = CInt(Math.Ceiling(bolBorder / 2))
+        Dim iBorderSize As Integer = Math.Max(1, iBorderWidth)
+        iBorderFloorPosition = CInt(Math.Floor(iBorderSize / 2))
+        iBorderCeilingPosition = CInt(Math.Ceiling(iBorderSize / 2))
         Const TEXTX As Integer = 8
         Const TEXTY As Integer = 8
         ' The box is the measured text plus one border width on each side; text 100x37 with border
         ' 2 gives 104x41.
-        Dim w As Integer = CInt(sizString.Width + bolBorder * 2)
-        Dim h As Integer = CInt(sizString.Height + bolBorder * 2)
+        Dim w As Integer = CInt(sizString.Width + iBorderSize * 2)
+        Dim h As Integer = CInt(sizString.Height + iBorderSize * 2)
         ' levando em conta o valor x.
         If strAlignment = "Center" Then
-            ' With a 432-pixel bitmap and w = 104, (432 - 104 - 16) / 2 = 156, so c = 164, keeping
-            ' an 8-pixel margin on both sides.
-            c = CInt(TEXTX + Math.Round((bAmostra.Width - w - TEXTX * 2) / 2, 0))
+            ' With a 432-pixel bitmap and w = 104, (432 - 104 - 16) / 2 = 156, so iLeft = 164,
+            ' keeping an 8-pixel margin on both sides.
+            iLeft = CInt(TEXTX + Math.Round((bAmostra.Width - w - TEXTX * 2) / 2, 0))
         ElseIf strAlignment = "Right" Then
-            ' Right-aligned, c = 8 + 312 = 320, so the box ends 8 pixels from the right edge; any
-            ' other alignment string falls through to left.
-            c = CInt(TEXTX + Math.Round(bAmostra.Width - w - TEXTX * 2, 0))
+            ' Right-aligned, iLeft = 8 + 312 = 320, so the box ends 8 pixels from the right edge;
+            ' any other alignment string falls through to left.
+            iLeft = TEXTX + bAmostra.Width - w - TEXTX * 2
         Else
-            c = TEXTX
+            iLeft = TEXTX
         End If
-        d = TEXTY
+        iTop = TEXTY
 
         ' desenhamos a borda
-        Dim pbordercolor As New Pen(cForeground, bolBorder)
+        Dim pbordercolor As New Pen(cForeground, iBorderSize)
         ' The last point repeats the start one pixel to the right, so the stroke overlaps itself
         ' at the starting corner.
-        g.DrawLines(pbordercolor, New Point() {New Point(c + bolBorderFloorPosition, d + bolBorderFloorPosition), New Point(c + w - bolBorderCeilingPosition, d + bolBorderFloorPosition), New Point(c + w - bolBorderCeilingPosition, d + h - bolBorderCeilingPosition), New Point(c + bolBorderFloorPosition, d + h - bolBorderCeilingPosition), New Point(c + bolBorderFloorPosition, d + bolBorderFloorPosition), New Point(c + bolBorderFloorPosition + 1, d + bolBorderFloorPosition)})
+        g.DrawLines(pbordercolor, New Point() {New Point(iLeft + iBorderFloorPosition, iTop + iBorderFloorPosition), New Point(iLeft + w - iBorderCeilingPosition, iTop + iBorderFloorPosition), New Point(iLeft + w - iBorderCeilingPosition, iTop + h - iBorderCeilingPosition), New Point(iLeft + iBorderFloorPosition, iTop + h - iBorderCeilingPosition), New Point(iLeft + iBorderFloorPosition, iTop + iBorderFloorPosition), New Point(iLeft + iBorderFloorPosition + 1, iTop + iBorderFloorPosition)})
 
         ' The fill starts inside the outline so the border stroke stays visible.
-        g.FillRectangle(New SolidBrush(cTextBackground), c + bolBorder, d + bolBorder, w - bolBorder * 2, h - bolBorder * 2)
-        g.DrawString(strAmostra, fntDescription, New SolidBrush(cForeground), New PointF(c + bolBorderFloorPosition + 1, d + bolBorderFloorPosition + 1), sf)
+        g.FillRectangle(New SolidBrush(cTextBackground), iLeft + iBorderSize, iTop + iBorderSize, w - iBorderSize * 2, h - iBorderSize * 2)
+        g.DrawString(strAmostra, fntDescription, New SolidBrush(cForeground), New PointF(iLeft + iBorderFloorPosition + 1, iTop + iBorderFloorPosition + 1), sf)
         pbordercolor.Dispose()
         g.Dispose()
 
