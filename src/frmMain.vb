@@ -53,15 +53,15 @@ Public Class frmMain
 
         Try
             fntDescription = New Font(strFontName, sngFontSize, fntStyle)
-        Catch e1 As Exception
+        Catch ex As Exception
             ' Any failure building the stored font falls back to 12-point bold Arial.
             fntDescription = New Font("Arial", 12, FontStyle.Bold)
         End Try
 
-        ' Colours are stored as ARGB integers: -16777216 is opaque black and -1 is opaque white.
-        cBackground = Color.FromArgb(CInt(RegistryData.GetValue("Background color", -16777216)))
-        cTextBackground = Color.FromArgb(CInt(RegistryData.GetValue("Text background color", -16777216)))
-        cForeground = Color.FromArgb(CInt(RegistryData.GetValue("Foreground color", -1)))
+        ' Colours are stored as ARGB integers.
+        cBackground = Color.FromArgb(CInt(RegistryData.GetValue("Background color", Color.Black.ToArgb)))
+        cTextBackground = Color.FromArgb(CInt(RegistryData.GetValue("Text background color", Color.Black.ToArgb)))
+        cForeground = Color.FromArgb(CInt(RegistryData.GetValue("Foreground color", Color.White.ToArgb)))
 
         strAlignment = CStr(RegistryData.GetValue("Alignment", "Left"))
         iBorderWidth = CInt(RegistryData.GetValue("Border Width", 2))
@@ -82,10 +82,10 @@ Public Class frmMain
         BeginInvoke(New System.Threading.WaitCallback(AddressOf Build), New Object() {Nothing})
     End Sub
 
-    Private Sub Build(ByVal si As Object)
+    Private Sub Build(ByVal state As Object)
         ' This sub performs the actual image assembly
-        Dim x As Object
-        Dim y As Object
+        Dim iImageWidth As Integer
+        Dim iImageHeight As Integer
 
         ' Controls stay disabled for the whole build. Both the success exit and Exit_Build
         ' re-enable them.
@@ -126,7 +126,7 @@ Public Class frmMain
                     ' 98.
                     alImages.Add(newImage)
                     orgImage.Dispose()
-                Catch e1 As Exception
+                Catch ex As Exception
                     MessageBox.Show(strFilename & " could not be opened.", "Build failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     For Each bmpImage As Bitmap In alImages
                         bmpImage.Dispose()
@@ -136,8 +136,8 @@ Public Class frmMain
                 End Try
             Next
 
-            Dim iMaxImageWidth As Integer = 0
-            Dim iMaxImageHeight As Integer = 0
+            Dim iTotalImageWidth As Integer = 0
+            Dim iTotalImageHeight As Integer = 0
             Dim iColumns As Integer
             Dim iRows As Integer
             Dim iRow As Integer
@@ -157,34 +157,34 @@ Public Class frmMain
             ' Each row takes the height of its tallest image and each column the width of its
             ' widest.
             For i As Integer = 0 To alImages.Count - 1
-                iRow = CInt(i \ iColumns)
-                iColumn = CInt(i Mod iColumns)
-                iRowHeights(iRow) = CInt(Math.Max(iRowHeights(iRow), CType(alImages(i), Bitmap).Height))
-                iColumnWidths(iColumn) = CInt(Math.Max(iColumnWidths(iColumn), CType(alImages(i), Bitmap).Width))
+                iRow = i \ iColumns
+                iColumn = i Mod iColumns
+                iRowHeights(iRow) = Math.Max(iRowHeights(iRow), CType(alImages(i), Bitmap).Height)
+                iColumnWidths(iColumn) = Math.Max(iColumnWidths(iColumn), CType(alImages(i), Bitmap).Width)
             Next
 
             For i As Integer = 0 To iColumns - 1
-                iMaxImageWidth += iColumnWidths(i)
+                iTotalImageWidth += iColumnWidths(i)
             Next
 
             For i As Integer = 0 To iRows - 1
-                iMaxImageHeight += iRowHeights(i)
+                iTotalImageHeight += iRowHeights(i)
             Next
 
             ' One border sits left of every column, plus one at the right edge. Widths 100 and 120
             ' with border 2 give 220 + 3 * 2 = 226 pixels.
-            Dim bmpFinal As New Bitmap(iMaxImageWidth + (iColumns + 1) * iBorderWidth, iMaxImageHeight + (iRows + 1) * iBorderWidth)
+            Dim bmpFinal As New Bitmap(iTotalImageWidth + (iColumns + 1) * iBorderWidth, iTotalImageHeight + (iRows + 1) * iBorderWidth)
             Dim g As Graphics = Graphics.FromImage(bmpFinal)
             g.FillRectangle(New SolidBrush(cBackground), 0, 0, bmpFinal.Width, bmpFinal.Height)
             Dim p As New Pen(cForeground, iBorderWidth)
             ' The pen is centred on its path, so the path is set in by half the width. Border 3
-            ' gives p0 = 1 and p1 = 2; border 2 gives 1 and 1.
-            Dim p0 As Integer = CInt(Math.Floor(iBorderWidth / 2))
-            Dim p1 As Integer = CInt(Math.Ceiling(iBorderWidth / 2))
+            ' gives a floor position of 1 and a ceiling position of 2; border 2 gives 1 and 1.
+            Dim iBorderFloorPosition As Integer = CInt(Math.Floor(iBorderWidth / 2))
+            Dim iBorderCeilingPosition As Integer = CInt(Math.Ceiling(iBorderWidth / 2))
 
             ' The path returns to the first corner and goes one pixel on, so that corner is drawn
             ' as a join like the other three.
-            Dim pts() As Point = New Point() {New Point(p0, p0), New Point(bmpFinal.Width - p1, p0), New Point(bmpFinal.Width - p1, bmpFinal.Height - p1), New Point(p0, bmpFinal.Height - p1), New Point(p0, p0), New Point(p0 + 1, p0)}
+            Dim pts() As Point = New Point() {New Point(iBorderFloorPosition, iBorderFloorPosition), New Point(bmpFinal.Width - iBorderCeilingPosition, iBorderFloorPosition), New Point(bmpFinal.Width - iBorderCeilingPosition, bmpFinal.Height - iBorderCeilingPosition), New Point(iBorderFloorPosition, bmpFinal.Height - iBorderCeilingPosition), New Point(iBorderFloorPosition, iBorderFloorPosition), New Point(iBorderFloorPosition + 1, iBorderFloorPosition)}
 
             ' A GDI+ pen of width 0 still draws one pixel, so a zero border has to skip drawing.
             If iBorderWidth > 0 Then g.DrawLines(p, pts)
@@ -194,10 +194,10 @@ Public Class frmMain
 
             sbp1.Text = "Building..."
             For i As Integer = 0 To alImages.Count - 1
-                iRow = CInt(i \ iColumns)
-                iColumn = CInt(i Mod iColumns)
-                x = CType(alImages(i), Bitmap).Width
-                y = CType(alImages(i), Bitmap).Height
+                iRow = i \ iColumns
+                iColumn = i Mod iColumns
+                iImageWidth = CType(alImages(i), Bitmap).Width
+                iImageHeight = CType(alImages(i), Bitmap).Height
 
                 ' Calculate where to draw the image
                 If iColumn = 0 Then
@@ -222,20 +222,20 @@ Public Class frmMain
                 ' full width. Vertical ones are drawn only while in the first row, over the full
                 ' height.
                 If (iColumn = 0) And (iRow > 0) And (iBorderWidth > 0) Then
-                    g.DrawLine(p, p0, iCurY - p1, bmpFinal.Width - p1, iCurY - p1)
+                    g.DrawLine(p, iBorderFloorPosition, iCurY - iBorderCeilingPosition, bmpFinal.Width - iBorderCeilingPosition, iCurY - iBorderCeilingPosition)
                 End If
 
                 If (iRow = 0) And (iColumn > 0) And (iBorderWidth > 0) Then
-                    g.DrawLine(p, iCurX - p1, p0, iCurX - p1, bmpFinal.Height - p1)
+                    g.DrawLine(p, iCurX - iBorderCeilingPosition, iBorderFloorPosition, iCurX - iBorderCeilingPosition, bmpFinal.Height - iBorderCeilingPosition)
                 End If
 
                 ' Each image is centred in its cell, and \ already floors, so a 95-pixel image in
                 ' a 120-pixel column is offset 12.
-                Dim xc As Integer = CInt(Math.Floor(CDbl((iColumnWidths(iColumn) - x) \ 2)))
-                Dim yc As Integer = CInt(Math.Floor(CDbl((iRowHeights(iRow) - y) \ 2)))
+                Dim xc As Integer = (iColumnWidths(iColumn) - iImageWidth) \ 2
+                Dim yc As Integer = (iRowHeights(iRow) - iImageHeight) \ 2
 
                 ' Draw the image in proper location
-                g.DrawImage(alImages(i), iCurX + xc, iCurY + yc, x, y)
+                g.DrawImage(alImages(i), iCurX + xc, iCurY + yc, iImageWidth, iImageHeight)
             Next
             p.Dispose()
 
@@ -247,20 +247,19 @@ Public Class frmMain
 
             If tbDescription.Text.Trim.Length > 0 Then
                 Dim Description As String = tbDescription.Text
-                Dim layoutRectangle1 As New PointF(0, 0)
-                Dim format1 As New StringFormat
-                format1.FormatFlags = StringFormatFlags.FitBlackBox
-                format1.FormatFlags = format1.FormatFlags Or StringFormatFlags.NoClip
-                format1.FormatFlags = format1.FormatFlags Or StringFormatFlags.NoWrap
+                Dim ptStrLocation As New PointF(0, 0)
+                Dim sf As New StringFormat
+                sf.FormatFlags = StringFormatFlags.FitBlackBox
+                sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoClip
+                sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
 
-                Dim size As New SizeF
-                size = g.MeasureString(Description, fntDescription, layoutRectangle1, format1)
+                Dim size As SizeF = g.MeasureString(Description, fntDescription, ptStrLocation, sf)
 
-                ' The caption frame is at least 1 pixel wide even with no grid border. p0 and p1
-                ' are recomputed for it, since the grid no longer needs them.
+                ' The caption frame is at least 1 pixel wide even with no grid border. The floor and
+                ' ceiling positions are recomputed for it, since the grid no longer needs them.
                 Dim iBorderSize As Integer = Math.Max(1, iBorderWidth)
-                p0 = CInt(Math.Floor(iBorderSize / 2))
-                p1 = CInt(Math.Ceiling(iBorderSize / 2))
+                iBorderFloorPosition = CInt(Math.Floor(iBorderSize / 2))
+                iBorderCeilingPosition = CInt(Math.Ceiling(iBorderSize / 2))
                 Dim iLeftMargin As Integer = 8
                 Dim iTopMargin As Integer = 8
                 Dim iWidth As Integer = CInt(size.Width + iBorderSize * 2)
@@ -273,30 +272,30 @@ Public Class frmMain
                 ElseIf strAlignment = "Right" Then
                     ' With the same numbers, 8 + 500 - 100 - 16 = 392, which leaves the box 8
                     ' pixels from the right edge.
-                    iLeftMargin = Convert.ToInt32(iLeftMargin + Math.Round(bmpFinal.Width - iWidth - iLeftMargin * 2, 0))
+                    iLeftMargin += bmpFinal.Width - iWidth - iLeftMargin * 2
                 End If
 
                 Dim p2 As New Pen(cForeground, iBorderSize)
-                pts = New Point() {New Point(iLeftMargin + p0, iTopMargin + p0), New Point(iLeftMargin + iWidth - p1, iTopMargin + p0), New Point(iLeftMargin + iWidth - p1, iTopMargin + iHeight - p1), New Point(iLeftMargin + p0, iTopMargin + iHeight - p1), New Point(iLeftMargin + p0, iTopMargin + p0), New Point(iLeftMargin + p0 + 1, iTopMargin + p0)}
+                pts = New Point() {New Point(iLeftMargin + iBorderFloorPosition, iTopMargin + iBorderFloorPosition), New Point(iLeftMargin + iWidth - iBorderCeilingPosition, iTopMargin + iBorderFloorPosition), New Point(iLeftMargin + iWidth - iBorderCeilingPosition, iTopMargin + iHeight - iBorderCeilingPosition), New Point(iLeftMargin + iBorderFloorPosition, iTopMargin + iHeight - iBorderCeilingPosition), New Point(iLeftMargin + iBorderFloorPosition, iTopMargin + iBorderFloorPosition), New Point(iLeftMargin + iBorderFloorPosition + 1, iTopMargin + iBorderFloorPosition)}
                 g.DrawLines(p2, pts)
                 p2.Dispose()
                 ' The fill starts inside the frame so it does not cover the frame line.
                 g.FillRectangle(New SolidBrush(cTextBackground), iLeftMargin + iBorderSize, iTopMargin + iBorderSize, iWidth - iBorderSize * 2, iHeight - iBorderSize * 2)
-                g.DrawString(Description, fntDescription, New SolidBrush(cForeground), New PointF(iLeftMargin + p0 + 1, iTopMargin + p0 + 1), format1)
+                g.DrawString(Description, fntDescription, New SolidBrush(cForeground), New PointF(iLeftMargin + iBorderFloorPosition + 1, iTopMargin + iBorderFloorPosition + 1), sf)
             End If
 
             sbp1.Text = "Saving..."
             Try
-                Dim itpcsps As New System.Drawing.Imaging.EncoderParameters(1)
+                Dim encoderParameters As New System.Drawing.Imaging.EncoderParameters(1)
                 ' The quality parameter is used only on the JPEG path. BMP is saved without
                 ' encoder parameters.
-                itpcsps.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CType(tbarQuality.Value, Long))
+                encoderParameters.Param(0) = New System.Drawing.Imaging.EncoderParameter(System.Drawing.Imaging.Encoder.Quality, CType(tbarQuality.Value, Long))
                 If tbOutputPath.Text.ToLower.EndsWith(".bmp") Then
                     bmpFinal.Save(tbOutputPath.Text, System.Drawing.Imaging.ImageFormat.Bmp)
                 Else
-                    bmpFinal.Save(tbOutputPath.Text, GetEncoderInfo("image/jpeg"), itpcsps)
+                    bmpFinal.Save(tbOutputPath.Text, GetEncoderInfo("image/jpeg"), encoderParameters)
                 End If
-            Catch e1 As Exception
+            Catch ex As Exception
                 MessageBox.Show("File could not be saved.", "Build failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 g.Dispose()
                 bmpFinal.Dispose()
@@ -331,18 +330,18 @@ Exit_Build:
         If Directory.Exists(CType(RegistryData.GetValue("Last directory", ""), String)) Then ofdInput.InitialDirectory = CType(RegistryData.GetValue("Last directory", ""), String)
         If ofdInput.ShowDialog() = DialogResult.OK Then
             ' Add the new files in an alpha sorted ArrayList
-            Dim strNewItems As ArrayList = New ArrayList
+            Dim alNewItems As ArrayList = New ArrayList
             Dim strFilename As String
             For Each strFilename In ofdInput.FileNames
-                strNewItems.Add(strFilename)
+                alNewItems.Add(strFilename)
             Next
 
             ' Sort the names the user entered
-            strNewItems.Sort()
+            alNewItems.Sort()
 
             ' now add them only if they don't already exist in the list
             Dim strOne As String
-            For Each strOne In strNewItems
+            For Each strOne In alNewItems
                 ' Names already in the list are skipped, compared as exact strings.
                 If Not lbFiles.Items.Contains(strOne) Then
                     lbFiles.Items.Add(strOne)
@@ -374,19 +373,17 @@ Exit_Build:
 
     Private Sub UpdateListboxExtent()
         Dim g As Graphics = lbFiles.CreateGraphics
-        Dim iLargest As Double = 0
-        Dim iCurrent As Double
-        Dim sz As SizeF
+        Dim dblLargest As Double = 0
+        Dim dblCurrent As Double
 
         For i As Integer = 0 To lbFiles.Items.Count - 1
-            sz = g.MeasureString(lbFiles.Items(i).ToString, lbFiles.Font)
-            iCurrent = sz.Width
-            If iCurrent > iLargest Then iLargest = iCurrent
+            dblCurrent = g.MeasureString(lbFiles.Items(i).ToString, lbFiles.Font).Width
+            If dblCurrent > dblLargest Then dblLargest = dblCurrent
         Next
         g.Dispose()
         ' The extent of the widest name lets the horizontal scroll bar reach the end of long
         ' paths.
-        lbFiles.HorizontalExtent = CInt(iLargest)
+        lbFiles.HorizontalExtent = CInt(dblLargest)
 
         lblRowCount.Text = "Files: " & lbFiles.Items.Count
     End Sub
@@ -404,7 +401,7 @@ Exit_Build:
         UpdateListboxExtent()
     End Sub
 
-    Private Function GetEncoderInfo(ByVal strMimeType As Object) As System.Drawing.Imaging.ImageCodecInfo
+    Private Function GetEncoderInfo(ByVal strMimeType As String) As System.Drawing.Imaging.ImageCodecInfo
         Dim arrICI As System.Drawing.Imaging.ImageCodecInfo() = System.Drawing.Imaging.ImageCodecInfo.GetImageEncoders
         Dim intC As Integer
         For intC = 0 To arrICI.Length - 1
