@@ -330,18 +330,18 @@ Exit_Build:
         If Directory.Exists(CType(RegistryData.GetValue("Last directory", ""), String)) Then ofdInput.InitialDirectory = CType(RegistryData.GetValue("Last directory", ""), String)
         If ofdInput.ShowDialog() = DialogResult.OK Then
             ' Add the new files in an alpha sorted ArrayList
-            Dim alNewItems As ArrayList = New ArrayList
+            Dim strNewItems As ArrayList = New ArrayList
             Dim strFilename As String
             For Each strFilename In ofdInput.FileNames
-                alNewItems.Add(strFilename)
+                strNewItems.Add(strFilename)
             Next
 
             ' Sort the names the user entered
-            alNewItems.Sort()
+            strNewItems.Sort()
 
             ' now add them only if they don't already exist in the list
             Dim strOne As String
-            For Each strOne In alNewItems
+            For Each strOne In strNewItems
                 ' Names already in the list are skipped, compared as exact strings.
                 If Not lbFiles.Items.Contains(strOne) Then
                     lbFiles.Items.Add(strOne)
